@@ -43,6 +43,7 @@ Public Class frmVBCopySourceFiles1
   ''' </summary>
   Private g_tblSystemMAX As Integer = -1                             '上記サイズ
   Private g_strProcLog As String = ""                                '処理ログ
+  Private g_strFatalErrMSG As String = ""                            '処理中断時のエラーメッセージ
 
   Public Sub New()
     MyBase.New()
@@ -441,6 +442,8 @@ Public Class frmVBCopySourceFiles1
       Next intI
       g_tblSystemMAX -= 1
       ReDim Preserve g_tblSystem(g_tblSystemMAX)
+      '削除したリストを終了時に保存
+      g_swUpdate = True
       '表示
       GP_InitControls()
     End If
@@ -603,8 +606,8 @@ Public Class frmVBCopySourceFiles1
     '* 後処理
     '**************************************************************************************************
     g_swBatchDuringProc = False
-    ' This is the only place g_swUpdate is set. Settings other than the form position are saved on
-    ' close only after a run has reached this point.
+    ' Settings other than the form position are saved on close only after a run has reached this
+    ' point, or after a system was deleted from the list.
     g_swUpdate = True
 
     ' A non-empty result from FP_MakeArchive is shown as an error, with the change log appended

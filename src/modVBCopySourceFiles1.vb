@@ -75,7 +75,7 @@ Module modVBCopySourceFiles1
         strParam = "a """ & strArchiveFile & """ -d1 -jp1 """ & strLeftDir & """ " & strRightDir
 
         '書庫作成(unlha32.dllを呼び出し)
-        intRtn = Unlha(intHwnd, strParam, Nothing, 0)
+        intRtn = Unlha(intHwnd, strParam, String.Empty, 0)
         If intRtn <> 0 Then
             'エラー時、書庫ファイルを削除しない。
             FP_LhaMakeArchive = "書庫の作成に失敗しました。(" & intRtn.ToString & ")"
@@ -165,7 +165,7 @@ Module modVBCopySourceFiles1
         End If
 
         '書庫作成(7-zip32.dllを呼び出し)
-        intRtn = SevenZip(intHwnd, strParam, Nothing, 0)
+        intRtn = SevenZip(intHwnd, strParam, String.Empty, 0)
         If intRtn <> 0 Then
             'エラー時、書庫ファイルを削除しない。
             FP_ZipMakeArchive = "書庫の作成に失敗しました。(" & intRtn.ToString & ")"
