@@ -107,7 +107,7 @@ Public Class FormDriver
     ''' <summary>Runs a program and gives back its exit code and output.</summary>
     Public Shared Function RunProgram(strProgram As String, strArgs As String) As Tuple(Of Integer, String)
         Dim info As New ProcessStartInfo(strProgram, strArgs) With {.UseShellExecute = False,
-                                                                   .RedirectStandardOutput = True}
+                                                                   .RedirectStandardOutput = True, .RedirectStandardError = True}
         Using p As Process = Process.Start(info)
             Dim strOut As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
