@@ -4,7 +4,6 @@
 ''' </summary>
 Public Class clsOmitDoubleClick2
 
-    Private m_objForm As Form
     Private m_datLastClick As Date = Date.MinValue
     Private m_blnOmit As Boolean = False
 
@@ -14,11 +13,10 @@ Public Class clsOmitDoubleClick2
     '------------------------------------------------------------------------------
     '　機能：初期化
     '　引数：Form objForm              I:対象フォーム
-    '　　　：Boolean blnEnabled        I:抑止機能の有効／無効
-    '　　　：Boolean blnEnabledODC     O:抑止機能の有効／無効(フォームの変数に設定)
+    '　　　：Boolean blnEnabled        I:イベント処理の有効／無効
+    '　　　：Boolean blnEnabledODC     O:blnEnabled を受け取るフォームの変数
     '------------------------------------------------------------------------------
     Public Sub New(ByVal objForm As Form, ByVal blnEnabled As Boolean, ByRef blnEnabledODC As Boolean)
-        m_objForm = objForm
         blnEnabledODC = blnEnabled
     End Sub
 

@@ -130,6 +130,7 @@ Public Class StartTests
                 Assert.True(.CHK_EDIT_DATE.Checked)
                 Assert.True(.CHK_PermitCopyBin.Checked)
                 Assert.False(.CHK_PermitCopyObj.Checked)
+                Assert.Equal("", .TXT_PASSWORD.Text)
             End With
         End Using
     End Sub
