@@ -28,5 +28,6 @@ test: build
 	    awk '{ t += $$2; e += $$4; f += $$6; s += $$8 } END { print t - e - f - s " passed, " e + f " failed, " s " skipped" }'; \
 	  exit $$status
 
-run: build
+run: $(STUBS)
+	dotnet build src -c $(CONFIG) -nologo -v q
 	$(MONOENV) $$( [ -n "$$DISPLAY" ] || echo xvfb-run -a ) mono $(EXE)
