@@ -562,6 +562,7 @@ Public Class frmVBCopySourceFiles1
       MessageBox2.DialogShow(Me, g_strFatalErrMSG, _
                    "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
                     MessageBoxDefaultButton.Button1)
+      g_swBatchDuringProc = False
       GP_SetEnabled(True)
       STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
 
@@ -575,6 +576,7 @@ Public Class frmVBCopySourceFiles1
       MessageBox2.DialogShow(Me, g_strFatalErrMSG, _
                    "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
                     MessageBoxDefaultButton.Button1)
+      g_swBatchDuringProc = False
       GP_SetEnabled(True)
       STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
 
@@ -698,9 +700,9 @@ Public Class frmVBCopySourceFiles1
     ' same.
     If strSrcPath = strDstPath Then
       GP_AppendMessage(strERR, "「コピー先フォルダ」と「コピー元フォルダ」が同じです。")
-    ElseIf strSrcPath.StartsWith(strDstPath) Then
+    ElseIf strSrcPath.StartsWith(strDstPath & g_cnsYen) Then
       GP_AppendMessage(strERR, "「コピー元フォルダ」が「コピー先フォルダ」に含まれています。")
-    ElseIf strDstPath.StartsWith(strSrcPath) Then
+    ElseIf strDstPath.StartsWith(strSrcPath & g_cnsYen) Then
       GP_AppendMessage(strERR, "「コピー先フォルダ」が「コピー元フォルダ」に含まれています。")
     End If
 
@@ -844,7 +846,7 @@ Public Class frmVBCopySourceFiles1
         g_strProcLog += "[フォルダ削除]" & strDstPath.Substring(g_intDstPathNameLength) & ControlChars.CrLf
         Return True
       Catch ex As Exception
-        MessageBox2.DialogShow(Me, "コピー先フォルダの削除に失敗しました。" & ControlChars.CrLf & strSrcPath, _
+        MessageBox2.DialogShow(Me, "コピー先フォルダの削除に失敗しました。" & ControlChars.CrLf & strDstPath, _
          "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
           MessageBoxDefaultButton.Button1)
         Return False

@@ -72,7 +72,7 @@ Module modVBCopySourceFiles1
         strRightDir = strArchiveDir.Substring(intIdx)
 
         'パラメータ作成(d1:ファイルの日付時刻と属性を保存 jp1:相対パスを保存)
-        strParam = "a """ & strArchiveFile & """ -d1 -jp1 """ & strLeftDir & """ " & strRightDir
+        strParam = "a """ & strArchiveFile & """ -d1 -jp1 """ & strLeftDir & """ """ & strRightDir & """"
 
         '書庫作成(unlha32.dllを呼び出し)
         intRtn = Unlha(intHwnd, strParam, String.Empty, 0)
@@ -160,8 +160,9 @@ Module modVBCopySourceFiles1
         ' strPassword must not be Nothing, because .Length would throw. An empty string means no
         ' password.
         If strPassword.Length <> 0 Then
-            ' The password follows -p with no space.
-            strParam = strParam & " -p" & strPassword
+            ' The password follows -p with no space, and the switch is quoted so that a space in
+            ' the password stays in it.
+            strParam = strParam & " ""-p" & strPassword & """"
         End If
 
         '書庫作成(7-zip32.dllを呼び出し)

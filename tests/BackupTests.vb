@@ -94,7 +94,7 @@ Public Class BackupTests
 
     <Fact>
     Public Sub J6_Zip_NamedDatedWithPassword_OrNamedFromTheSource()
-        FormDriver.SaveSettings("", intArchive:=0, blnDate:=True, blnPassword:=True, strPassword:="p$w")
+        FormDriver.SaveSettings("", intArchive:=0, blnDate:=True, blnPassword:=True, strPassword:="p $w")
         Dim strSrc As String = Path.Combine(FormDriver.NewFolder(), "Proj")
         Dim strDst As String = FormDriver.NewFolder()
         FormDriver.WriteFiles(strSrc, "a.vb", "sub/b.vb")
@@ -105,7 +105,7 @@ Public Class BackupTests
             Assert.StartsWith("終了しました。", d.LastMessage)
             Dim strOut As String = FormDriver.NewFolder()
             Assert.NotEqual(0, FormDriver.RunProgram("7z", "x -pwrong -o" & strOut & " " & strZip).Item1)
-            Assert.Equal(0, FormDriver.RunProgram("7z", "x -pp$w -y -o" & strOut & " " & strZip).Item1)
+            Assert.Equal(0, FormDriver.RunProgram("7z", "x ""-pp $w"" -y -o" & strOut & " " & strZip).Item1)
             Assert.Equal("sub/b.vb", File.ReadAllText(Path.Combine(strOut, "Proj", "sub", "b.vb")))
 
             d.Form.TXT_ZIPNAME.Text = ""
@@ -121,16 +121,16 @@ Public Class BackupTests
     <Fact>
     Public Sub J6_Lha_PacksTheCopy_None_MakesNoArchive()
         FormDriver.SaveSettings("", intArchive:=1)
-        Dim strSrc As String = Path.Combine(FormDriver.NewFolder(), "Proj")
+        Dim strSrc As String = Path.Combine(FormDriver.NewFolder(), "My Proj")
         Dim strDst As String = FormDriver.NewFolder()
         FormDriver.WriteFiles(strSrc, "a.vb", "sub/b.vb")
         Using d As New FormDriver()
             d.RunBackup("T", strSrc, strDst)
-            Dim strList As String = FormDriver.RunProgram("lha", "l " & Path.Combine(strDst, "Proj.lzh")).Item2
-            Assert.Contains("Proj/sub/b.vb", strList)
-            Assert.Contains("Proj/a.vb", strList)
+            Dim strList As String = FormDriver.RunProgram("lha", "l """ & Path.Combine(strDst, "My Proj.lzh") & """").Item2
+            Assert.Contains("My Proj/sub/b.vb", strList)
+            Assert.Contains("My Proj/a.vb", strList)
 
-            File.Delete(Path.Combine(strDst, "Proj.lzh"))
+            File.Delete(Path.Combine(strDst, "My Proj.lzh"))
             d.Click(d.Form.OPT_NON)
             d.Click(d.Form.BTN_OK)
             Assert.StartsWith("終了しました。", d.LastMessage)
