@@ -273,7 +273,7 @@ Public Class frmVBCopySourceFiles1
     ' 操作制御
     GP_InitControls()
     '処理中でないことを明示する
-    STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。" & _
+    STS_STATUS.Text = g_cnsGuide & _
                         " (Ver" & My.Application.Info.Version.ToString & ")"
     ' システムタイトルにフォーカス設定
     CBO_SYSTEM_TITLE.Select()
@@ -296,7 +296,7 @@ Public Class frmVBCopySourceFiles1
     ' [OK]処理
     GP_OK_Click()
     '処理中でないことを明示する
-    STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
+    STS_STATUS.Text = g_cnsGuide
 
   End Sub
 
@@ -409,7 +409,7 @@ Public Class frmVBCopySourceFiles1
     If MessageBox2.DialogShow(Me, _
            "「コピーを除外するサブフォルダ」を消去します。" & _
            ControlChars.CrLf & "よろしいですね？", _
-           "VB.NETソ－スファイル退避", MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
+           g_cnsProgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
             MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
       g_objOmitDoubleClick.OmitDoubleClick = True
       '表示クリア
@@ -431,7 +431,7 @@ Public Class frmVBCopySourceFiles1
     If MessageBox2.DialogShow(Me, _
            "表示中のシステムをリストから削除します。" & _
            ControlChars.CrLf & "よろしいですね？", _
-           "VB.NETソ－スファイル退避", MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
+           g_cnsProgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
             MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
 
       g_objOmitDoubleClick.OmitDoubleClick = True
@@ -458,12 +458,12 @@ Public Class frmVBCopySourceFiles1
   '**************************************************************************************************
   Private Sub MNU_GUIDE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MNU_GUIDE.Click
     If Not g_blnEnabledODC OrElse g_objOmitDoubleClick.CheckDoubleClick(False) Then Exit Sub
-    Dim strFilePathName As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "VB.NETソースファイル退避.txt")
+    Dim strFilePathName As String = IO.Path.Combine(My.Application.Info.DirectoryPath, g_cnsDocumentFile)
     Try
       Process.Start(strFilePathName)
     Catch ex As Exception
       MessageBox2.DialogShow(Me, ex.Message, _
-         "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
+         g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
           MessageBoxDefaultButton.Button1)
     End Try
 
@@ -482,7 +482,7 @@ Public Class frmVBCopySourceFiles1
     If MessageBox2.DialogShow(Me, _
            "新規入力用に表示を消去します。" & _
            ControlChars.CrLf & "よろしいですね？", _
-           "VB.NETソ－スファイル退避", MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
+           g_cnsProgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
             MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
 
       g_objOmitDoubleClick.OmitDoubleClick = True
@@ -535,7 +535,7 @@ Public Class frmVBCopySourceFiles1
     If MessageBox2.DialogShow(Me, _
            "指定の内容で処理を開始します。" & _
            ControlChars.CrLf & "よろしいですね？", _
-           "VB.NETソ－スファイル退避", MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
+           g_cnsProgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, _
             MessageBoxDefaultButton.Button1) <> DialogResult.Yes Then
       Exit Sub
     End If
@@ -560,11 +560,11 @@ Public Class frmVBCopySourceFiles1
     '**************************************************************************************************
     If FP_SubFolderProc1(strSrcPathBase, strDstPathBase) = False AndAlso g_strFatalErrMSG.Length <> 0 Then
       MessageBox2.DialogShow(Me, g_strFatalErrMSG, _
-                   "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
+                   g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, _
                     MessageBoxDefaultButton.Button1)
       g_swBatchDuringProc = False
       GP_SetEnabled(True)
-      STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
+      STS_STATUS.Text = g_cnsGuide
 
       Exit Sub
     End If
@@ -574,11 +574,11 @@ Public Class frmVBCopySourceFiles1
     '**************************************************************************************************
     If FP_SubFolderProc2(g_strSrcPathName, g_strDstPathName) = False AndAlso g_strFatalErrMSG.Length <> 0 Then
       MessageBox2.DialogShow(Me, g_strFatalErrMSG, _
-                   "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
+                   g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, _
                     MessageBoxDefaultButton.Button1)
       g_swBatchDuringProc = False
       GP_SetEnabled(True)
-      STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
+      STS_STATUS.Text = g_cnsGuide
 
       Exit Sub
     End If
@@ -598,7 +598,7 @@ Public Class frmVBCopySourceFiles1
     Dim strMSG As String = FP_MakeArchive()
 
     GP_SetEnabled(True)
-    STS_STATUS.Text = "本処理ではビルドで生成されるファイルは除外してソースファイルのみのコピーが作成されます。"
+    STS_STATUS.Text = g_cnsGuide
 
     '画面リフレッシュ
     StatusStrip1.Refresh()
@@ -619,11 +619,11 @@ Public Class frmVBCopySourceFiles1
         strMSG = strMSG & ControlChars.CrLf & ControlChars.CrLf & g_strProcLog
       End If
       MessageBox2.DialogShow(Me, strMSG, _
-                "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
+                g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, _
                 MessageBoxDefaultButton.Button1)
     Else
       MessageBox2.DialogShow(Me, "終了しました。" & ControlChars.CrLf & ControlChars.CrLf & g_strProcLog, _
-              "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Information, _
+              g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, _
               MessageBoxDefaultButton.Button1)
     End If
 
@@ -786,7 +786,7 @@ Public Class frmVBCopySourceFiles1
     '
     If strERR.Length <> 0 Then
       MessageBox2.DialogShow(Me, strERR, _
-                            "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Warning, _
+                            g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, _
                     MessageBoxDefaultButton.Button1)
       Return False
     Else
@@ -847,7 +847,7 @@ Public Class frmVBCopySourceFiles1
         Return True
       Catch ex As Exception
         MessageBox2.DialogShow(Me, "コピー先フォルダの削除に失敗しました。" & ControlChars.CrLf & strDstPath, _
-         "VB.NETソ－スファイル退避", MessageBoxButtons.OK, MessageBoxIcon.Error, _
+         g_cnsProgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, _
           MessageBoxDefaultButton.Button1)
         Return False
       End Try
