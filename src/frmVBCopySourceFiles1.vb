@@ -87,7 +87,7 @@ Public Class frmVBCopySourceFiles1
       ' システム一覧コピー
       Dim intI As Integer = 0
       Dim intJ As Integer
-      Dim strSysTemList As String = String.Empty
+      Dim strSystemList As String = String.Empty
       Dim strWork As String
       ' Each record is saved as name, source, destination and zip name, then the non-empty omitted
       ' paths, separated by tabs. Records are separated by CRLF.
@@ -106,15 +106,15 @@ Public Class frmVBCopySourceFiles1
               strWork += ControlChars.Tab + .OMITPATH(intJ)
             End If
           Next intJ
-          If strSysTemList.Length <> 0 Then
-            strSysTemList += ControlChars.CrLf
+          If strSystemList.Length <> 0 Then
+            strSystemList += ControlChars.CrLf
           End If
-          strSysTemList += strWork
+          strSystemList += strWork
         End With
         intI = intI + 1
       End While
       'システム一覧保存
-      objMySettings.SystemInfo = strSysTemList
+      objMySettings.SystemInfo = strSystemList
       'その他各種項目保存
       Select Case True
         ' ArchiveMode 0 = ZIP, 1 = LHA, 2 = none. Form_Load maps these back the same way.
@@ -158,15 +158,15 @@ Public Class frmVBCopySourceFiles1
     End If
     GP_FormAdjustLocation1(Me, objMySettings.FormLocation, False, Nothing)
     '前回までの記録があればリストを復元
-    Dim strSysTemList As String = String.Empty + objMySettings.SystemInfo
+    Dim strSystemList As String = String.Empty + objMySettings.SystemInfo
     g_tblSystemMAX = -1
     ' ReDim to -1 gives a zero-length array, so the loops and GetUpperBound below work on an empty
     ' list.
     ReDim g_tblSystem(g_tblSystemMAX)
-    If strSysTemList.Length > 0 Then
+    If strSystemList.Length > 0 Then
       ' Records are joined with CRLF and split only on CR. Every line after the first therefore
       ' starts with an LF, which the Trim calls below remove.
-      Dim strLine() As String = strSysTemList.Split(ControlChars.Cr)
+      Dim strLine() As String = strSystemList.Split(ControlChars.Cr)
       For intI = 0 To strLine.GetUpperBound(0)
         If strLine(intI).Length <> 0 Then
           Dim strItem() As String = strLine(intI).Split(ControlChars.Tab)
@@ -1100,11 +1100,11 @@ Public Class frmVBCopySourceFiles1
         StatusStrip1.Refresh()
         System.Windows.Forms.Application.DoEvents()
         '実行
-        Dim strPaSSword As String = String.Empty
+        Dim strPassword As String = String.Empty
         If CHK_PASSWORD.Checked Then
-          strPaSSword = TXT_PASSWORD.Text.ToString.Trim
+          strPassword = TXT_PASSWORD.Text.ToString.Trim
         End If
-        Return FP_ZipMakeArchive(strZipName, strCopyToPath, Me.Handle.ToInt32(), strPaSSword)
+        Return FP_ZipMakeArchive(strZipName, strCopyToPath, Me.Handle.ToInt32(), strPassword)
 
       Case OPT_LHA.Checked
         '圧縮

@@ -90,8 +90,6 @@ Module modVBCopySourceFiles1
     '------------------------------------------------------------------------------
     Friend Function FP_CheckExistsLha() As String
 
-        Dim strTmp As UInt16
-
         FP_CheckExistsLha = String.Empty
 
         'バージョンチェック
@@ -99,7 +97,7 @@ Module modVBCopySourceFiles1
 
             ' The value is discarded. The call only proves the library can be loaded, and any
             ' exception is read as not installed.
-            strTmp = UnlhaGetVersion()
+            UnlhaGetVersion()
 
         Catch
 
@@ -181,14 +179,12 @@ Module modVBCopySourceFiles1
     '------------------------------------------------------------------------------
     Friend Function FP_CheckExistsZip() As String
 
-        Dim strTmp As UInt16
-
         FP_CheckExistsZip = String.Empty
 
         'バージョンチェック
         Try
 
-            strTmp = SevenZipGetVersion()
+            SevenZipGetVersion()
 
         Catch
 
