@@ -127,7 +127,7 @@ Public Class frmVBCopySourceFiles1
       End Select
       objMySettings.CheckEditDate = CHK_EDIT_DATE.Checked
       objMySettings.UsePassword = CHK_PASSWORD.Checked
-      objMySettings.PasswordText = TXT_PASSWORD.Text.ToString
+      objMySettings.PasswordText = TXT_PASSWORD.Text
       objMySettings.PasswordNoMask = CHK_PW_NO_MASK.Checked
       objMySettings.PermitCopyObj = CHK_PermitCopyObj.Checked
       objMySettings.PermitCopyBin = CHK_PermitCopyBin.Checked
@@ -182,9 +182,9 @@ Public Class frmVBCopySourceFiles1
               ' NO is the line position in the saved text, so blank or skipped lines leave gaps.
               ' It only orders the list and is renumbered in GP_UpdateInfoTable.
               .NO = intI + 1
-              .SYS_NAME = strItem(0).ToString.Trim
-              .SRC_PATH = strItem(1).ToString.Trim
-              .DST_PATH = strItem(2).ToString.Trim
+              .SYS_NAME = strItem(0).Trim
+              .SRC_PATH = strItem(1).Trim
+              .DST_PATH = strItem(2).Trim
               .ZIPNAME = String.Empty
               intU = strItem.GetUpperBound(0)
               If intU >= g_cnsFldCnt - 1 Then
@@ -195,7 +195,7 @@ Public Class frmVBCopySourceFiles1
                   intW = g_cnsFldCnt - 1
                 Else
                   intW = g_cnsFldCnt
-                  .ZIPNAME = strItem(g_cnsFldCnt - 1).ToString.Trim
+                  .ZIPNAME = strItem(g_cnsFldCnt - 1).Trim
                 End If
                 intO = 0
                 ' With no omitted paths, OMITPATH still gets one empty element. It is never left
@@ -207,7 +207,7 @@ Public Class frmVBCopySourceFiles1
                   .OMITPATH(0) = String.Empty
                 End If
                 While intW <= intU
-                  .OMITPATH(intO) = strItem(intW).ToString.Trim
+                  .OMITPATH(intO) = strItem(intW).Trim
                   intW += 1
                   intO += 1
                 End While
@@ -645,7 +645,7 @@ Public Class frmVBCopySourceFiles1
     '****************************************************************************
     '* SYSTEM TITLEのチェック
     '****************************************************************************
-    g_strSystemTitle = String.Empty + CBO_SYSTEM_TITLE.Text.ToString.Trim
+    g_strSystemTitle = String.Empty + CBO_SYSTEM_TITLE.Text.Trim
 
     If g_strSystemTitle.Length = 0 Then
       GP_AppendMessage(strERR, "「システムタイトル」が入力されていません。")
@@ -749,7 +749,7 @@ Public Class frmVBCopySourceFiles1
     '****************************************************************************
     If OPT_ZIP.Checked AndAlso _
         CHK_PASSWORD.Checked AndAlso _
-        TXT_PASSWORD.Text.ToString.Length = 0 Then
+        TXT_PASSWORD.Text.Length = 0 Then
       GP_AppendMessage(strERR, "「パスワード」が入力されていません。")
     End If
     If OPT_ZIP.Checked Then
@@ -763,7 +763,7 @@ Public Class frmVBCopySourceFiles1
     '****************************************************************************
     '* 圧縮ファイル名のチェック
     '****************************************************************************
-    g_strZipName = TXT_ZIPNAME.Text.ToString.Trim
+    g_strZipName = TXT_ZIPNAME.Text.Trim
     g_strZipName.ToUpper()
     If g_strZipName.Length <> 0 Then
       ' The name must be a bare base name, because the folder and the extension are added in
@@ -1102,7 +1102,7 @@ Public Class frmVBCopySourceFiles1
         '実行
         Dim strPassword As String = String.Empty
         If CHK_PASSWORD.Checked Then
-          strPassword = TXT_PASSWORD.Text.ToString.Trim
+          strPassword = TXT_PASSWORD.Text.Trim
         End If
         Return FP_ZipMakeArchive(strZipName, strCopyToPath, Me.Handle.ToInt32(), strPassword)
 
